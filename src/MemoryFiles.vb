@@ -1,0 +1,39 @@
+Imports System.IO.MemoryMappedFiles
+Imports System.Runtime.Serialization.Formatters.Binary
+
+Module MemoryFiles
+    ''' <summary>
+    ''' Layout of the shared map is a 4-byte Int32 character count followed by UTF-16 chars at 2
+    ''' bytes each. For example, 10 chars take 4 + 20 = 24 bytes.
+    ''' </summary>
+    Public Sub MemorySinxroOut()
+        Dim ArOutUnix() As Char
+        ArOutUnix = SrtUnix
+        Dim DCount As Integer = ArOutUnix.Length
+        Dim MapFileSinxroUnix = MemoryMappedFile.CreateOrOpen(Instrument + "SinxroOut.dat", DCount * 2 + 4)
+
+        Using ViewAccessorK = MapFileSinxroUnix.CreateViewAccessor(0, DCount * 2 + 4)
+            ViewAccessorK.Write(0, DCount)
+            ViewAccessorK.WriteArray(4, ArOutUnix, 0, ArOutUnix.Length)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Reads the count first, then that many chars starting at offset 4. Returns UNIX minus the
+    ''' number that Val parses from the text.
+    ''' </summary>
+    Public Function MemorySinxroIn() As Long
+        Dim DCount As Integer
+        Dim ArInChar() As Char
+        Dim ZnakFile As MemoryMappedFile = MemoryMappedFile.CreateOrOpen(Instrument + "SinxroOut.dat", DCount * 2 + 4)
+        Using ZnakAcsessor = ZnakFile.CreateViewAccessor(0, 4, MemoryMappedFileAccess.Read)
+            DCount = ZnakAcsessor.ReadInt32(0)
+        End Using
+        Using ZnakAcsessor = ZnakFile.CreateViewAccessor(4, DCount * 2, MemoryMappedFileAccess.Read)
+            ReDim ArInChar(0 To DCount - 1)
+            ZnakAcsessor.ReadArray(0, ArInChar, 0, DCount)
+        End Using
+        Return UNIX - Val(New String(ArInChar))
+    End Function
+
+End Module
