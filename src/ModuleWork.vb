@@ -38,30 +38,30 @@ Module ModuleWork
     Public Sub DeleteFilesTick1()
         Application.DoEvents()
         On Error Resume Next
-        System.IO.File.Delete(FolderName1 & "in_ticks.dat")
+        My.Computer.FileSystem.DeleteFile(FolderName1 & "in_ticks.dat")
         Application.DoEvents()
         On Error Resume Next
-        System.IO.File.Delete(FolderName1 & "out_ticks.dat")
+        My.Computer.FileSystem.DeleteFile(FolderName1 & "out_ticks.dat")
         Application.DoEvents()
         On Error Resume Next
-        System.IO.File.Delete(FolderName1 & "pid.dat")
+        My.Computer.FileSystem.DeleteFile(FolderName1 & "pid.dat")
         Application.DoEvents()
         On Error Resume Next
-        System.IO.File.Delete(FolderName1 & Instrument + ".dat")
+        My.Computer.FileSystem.DeleteFile(FolderName1 & Instrument + ".dat")
     End Sub
     Public Sub DeleteFilesTick2()
         On Error Resume Next
-        System.IO.File.Delete(FolderName2 & "in_ticks.dat")
+        My.Computer.FileSystem.DeleteFile(FolderName2 & "in_ticks.dat")
         On Error Resume Next
-        System.IO.File.Delete(FolderName2 & "out_ticks.dat")
+        My.Computer.FileSystem.DeleteFile(FolderName2 & "out_ticks.dat")
         On Error Resume Next
-        System.IO.File.Delete(FolderName2 & "pid.dat")
+        My.Computer.FileSystem.DeleteFile(FolderName2 & "pid.dat")
         On Error Resume Next
-        System.IO.File.Delete(FolderName2 & Instrument + ".dat")
+        My.Computer.FileSystem.DeleteFile(FolderName2 & Instrument + ".dat")
     End Sub
     Public Sub DeleteFilesTick()
         On Error Resume Next
-        System.IO.File.Delete(NamesFilesHistory)
+        My.Computer.FileSystem.DeleteFile(NamesFilesHistory)
     End Sub
     ''' <summary>
     ''' The relative path resolves against the current directory. Any serialization or file error is
