@@ -3,6 +3,12 @@ Imports System.Runtime.Serialization.Formatters.Binary
 
 Module MemoryFiles
     ''' <summary>
+    ''' Holds the newest heartbeat map: a named map lives only while a handle to it is open, so a map
+    ''' left to the garbage collector is lost before 7 s have passed.
+    ''' </summary>
+    Private MapFileSinxroUnix As MemoryMappedFile
+
+    ''' <summary>
     ''' Layout of the shared map is a 4-byte Int32 character count followed by UTF-16 chars at 2
     ''' bytes each. For example, 10 chars take 4 + 20 = 24 bytes.
     ''' </summary>
@@ -10,7 +16,7 @@ Module MemoryFiles
         Dim ArOutUnix() As Char
         ArOutUnix = SrtUnix
         Dim DCount As Integer = ArOutUnix.Length
-        Dim MapFileSinxroUnix = MemoryMappedFile.CreateOrOpen(Instrument + "SinxroOut.dat", DCount * 2 + 4)
+        MapFileSinxroUnix = MemoryMappedFile.CreateOrOpen(Instrument + "SinxroOut.dat", DCount * 2 + 4)
 
         Using ViewAccessorK = MapFileSinxroUnix.CreateViewAccessor(0, DCount * 2 + 4)
             ViewAccessorK.Write(0, DCount)
