@@ -1,15 +1,13 @@
 Imports System.IO
 Imports System.Reflection
 Imports System.Threading
-Imports Xunit.Abstractions
-Imports Xunit.Sdk
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Starts Ticks once per test run, as its own start does, and acts on its window as a user would.
-''' The worker threads start once per process, so the jobs run in the order of their names and the
-''' last one closes the window.
+''' Starts Ticks once per test run, as its own start does, with a setup.set that puts its window at
+''' (30, 40), and acts on the window as a user would. The worker threads start once per process, so
+''' this window stays open; closing is tried on a program of its own.
 ''' </summary>
 Module Program
     Private Started As FormSrart
@@ -17,6 +15,11 @@ Module Program
 
     Function Window() As FormSrart
         If Started Is Nothing Then
+            botSetup(0) = 30
+            botSetup(1) = 40
+            BotSetupSave()
+            botSetup(0) = 0
+            botSetup(1) = 0
             Dim UI As New Thread(Sub() Global.Ticks.My.MyApplication.Main(New String() {})) With {.IsBackground = True}
             UI.SetApartmentState(ApartmentState.STA)
             UI.Start()
@@ -92,15 +95,15 @@ Module Program
         Return File.Exists(Name.Replace("\"c, "/"c))
     End Function
 
+    Function Read(Name As String) As String
+        Try
+            Return File.ReadAllText(Name)
+        Catch
+            Return ""
+        End Try
+    End Function
+
     Function Running(Id As Integer) As Boolean
         Return Process.GetProcesses().Any(Function(P) P.Id = Id)
     End Function
 End Module
-
-Public Class ByName
-    Implements ITestCaseOrderer
-
-    Public Function OrderTestCases(Of TTestCase As ITestCase)(TestCases As IEnumerable(Of TTestCase)) As IEnumerable(Of TTestCase) Implements ITestCaseOrderer.OrderTestCases
-        Return TestCases.OrderBy(Function(Test) Test.TestMethod.Method.Name)
-    End Function
-End Class

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.IO.MemoryMappedFiles
 Imports System.Runtime.Serialization.Formatters.Binary
 
-Partial Public Class JobTests
+Public Class RelayTests
 
     <Fact>
     Public Sub Job03_StartNeedsSymbolAndQuietHeartbeat()
@@ -96,6 +96,8 @@ Partial Public Class JobTests
         Relay("Bull")
         Assert.True(Until(Function() MemorySinxroIn() <= 7))
         StopRelay()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
 
         Pick("Bull")
         Assert.Equal(Color.Red, Window.DmInstrument.BackColor)
@@ -120,12 +122,4 @@ Partial Public Class JobTests
         Assert.False(Exists(History) OrElse Exists(FolderName1 & "R_10.dat") OrElse Exists(FolderName1 & "in_ticks.dat") OrElse Exists(FolderName2 & "out_ticks.dat"))
         Assert.True(Until(Function() Not (Running(Helpers(0)) OrElse Running(Helpers(1)))))
     End Sub
-
-    Private Shared Function Read(Name As String) As String
-        Try
-            Return File.ReadAllText(Name)
-        Catch
-            Return ""
-        End Try
-    End Function
 End Class

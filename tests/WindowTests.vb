@@ -1,17 +1,10 @@
 Imports System.IO
 Imports System.Runtime.Serialization.Formatters.Binary
 
-<TestCaseOrderer("Ticks.Tests.ByName", "Ticks.Tests")>
-Partial Public Class JobTests
+Public Class WindowTests
 
     <Fact>
     Public Sub Job01_StartOpensWhereLastClosedWithFoldersThreadsAndHelp()
-        botSetup(0) = 30
-        botSetup(1) = 40
-        BotSetupSave()
-        botSetup(0) = 0
-        botSetup(1) = 0
-
         Dim Form As FormSrart = Window()
 
         Assert.Equal(New Point(30, 40), Form.Location)
@@ -56,27 +49,40 @@ Partial Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job11_CloseSavesPositionStopsThreadsAndDeletesFiles()
-        Dim Form As FormSrart = Window()
-        NamesFilesHistory = NameSaveTicks & "\R_75.tck"
-        Dim Files = {NamesFilesHistory, FolderName1 & "in_ticks.dat", FolderName2 & "out_ticks.dat", FolderName1 & "pid.dat"}
-        For Each Name In Files
-            File.WriteAllText(Name, "key")
-        Next
-        OnUI(Sub() Form.Location = New Point(70, 80))
+    Public Sub Job11_CloseWhileRelayingSavesPositionClosesHelpersDeletesFilesAndEnds()
+        Dim Others = TopWindows(" Tick v2.22")
+        Dim Before = Process.GetProcesses().Select(Function(P) P.Id).ToList()
+        botSetup(0) = 400
+        botSetup(1) = 40
+        BotSetupSave()
+        Using Ticks = Process.Start(New ProcessStartInfo("mono", "Ticks.exe") With {.UseShellExecute = False})
+            Dim Opened As IntPtr
+            Assert.True(Until(Function()
+                                  Opened = TopWindows(" Tick v2.22").Except(Others).FirstOrDefault()
+                                  Return Opened <> IntPtr.Zero
+                              End Function))
+            ClickAt(400 + 248, 40 + 30)
+            ClickAt(400 + 205, 40 + 318)
+            Assert.True(Until(Function() Read(FolderName1 & "in_ticks.dat") = "key&1089&R_10"))
+            Dim Helpers = Process.GetProcesses().Select(Function(P) P.Id).Except(Before).Where(Function(Id) Id <> Ticks.Id).ToList()
+            Dim Closing As Date = Date.UtcNow
 
-        OnUI(Sub() Form.Close())
+            CloseWindow(Opened)
 
-        Assert.All({StartSt1, StartSt2, KeyTc, LoadTc, FlOut}, Sub(Worker) Assert.NotEqual(0, Worker.ThreadState And (Threading.ThreadState.AbortRequested Or Threading.ThreadState.Stopped)))
-        Assert.All(Files, Sub(Name) Assert.False(Exists(Name)))
+            Assert.True(Ticks.WaitForExit(10000))
+            Assert.True(File.GetLastWriteTimeUtc("setup.set") >= Closing)
+            Assert.NotEmpty(Helpers)
+            Assert.True(Until(Function() Not Helpers.Any(AddressOf Running)))
+        End Using
+        Assert.False(Exists(FolderName1 & "in_ticks.dat") OrElse Exists(FolderName2 & "out_ticks.dat"))
         botSetup(0) = 0
         BotSetupLoad()
-        Assert.Equal({70, 80}, {botSetup(0), botSetup(1)})
+        Assert.Equal({400, 40}, {botSetup(0), botSetup(1)})
 
         Using Other As Stream = File.Create("setup.set")
             Call New BinaryFormatter().Serialize(Other, "not a setup")
         End Using
         BotSetupLoad()
-        Assert.Equal({70, 80}, {botSetup(0), botSetup(1)})
+        Assert.Equal({400, 40}, {botSetup(0), botSetup(1)})
     End Sub
 End Class
