@@ -51,7 +51,7 @@ Public Class WindowTests
     <Fact>
     Public Sub Job11_CloseWhileRelayingSavesPositionClosesHelpersDeletesFilesAndEnds()
         Dim Others = TopWindows(" Tick v2.22")
-        Dim Before = Process.GetProcesses().Select(Function(P) P.Id).ToList()
+        Dim Before = Monos()
         botSetup(0) = 400
         botSetup(1) = 40
         BotSetupSave()
@@ -64,7 +64,7 @@ Public Class WindowTests
             ClickAt(400 + 248, 40 + 30)
             ClickAt(400 + 205, 40 + 318)
             Assert.True(Until(Function() Read(FolderName1 & "in_ticks.dat") = "key&1089&R_10"))
-            Dim Helpers = Process.GetProcesses().Select(Function(P) P.Id).Except(Before).Where(Function(Id) Id <> Ticks.Id).ToList()
+            Dim Helpers = Monos().Except(Before).Where(Function(Id) Id <> Ticks.Id).ToList()
             Dim Closing As Date = Date.UtcNow
 
             CloseWindow(Opened)
@@ -85,4 +85,8 @@ Public Class WindowTests
         BotSetupLoad()
         Assert.Equal({400, 40}, {botSetup(0), botSetup(1)})
     End Sub
+
+    Private Shared Function Monos() As List(Of Integer)
+        Return Process.GetProcesses().Where(Function(P) P.ProcessName.StartsWith("mono")).Select(Function(P) P.Id).ToList()
+    End Function
 End Class
