@@ -33,9 +33,10 @@ Public Class FormSrart
     End Sub
 
     Private Sub FormSrart_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
-        ' Position is saved first, while the form still reports its final location.
-        botSetup(0) = Me.Location.X
-        botSetup(1) = Me.Location.Y
+        ' Position is saved first, while the form still reports its final location. A minimized or
+        ' maximized window saves the location it has when restored.
+        botSetup(0) = If(Me.WindowState = FormWindowState.Normal, Me.Location, Me.RestoreBounds.Location).X
+        botSetup(1) = If(Me.WindowState = FormWindowState.Normal, Me.Location, Me.RestoreBounds.Location).Y
         Call BotSetupSave()
         ' Threads are aborted before CloseProgramm and the file deletions, and the pauses give
         ' them time to unwind.
