@@ -240,7 +240,8 @@ Module StreamTicks
         Dim IndexKopi As Integer = 0
         Dim ArInChar() As Char
         Dim DCount As Integer
-        Dim MapFile As MemoryMappedFile
+        Dim MapFile As MemoryMappedFile = Nothing
+        Dim OldMapFile As MemoryMappedFile
 
         Do
             TickStartTimes(3) = My.Computer.Clock.TickCount
@@ -320,9 +321,13 @@ Module StreamTicks
 
                     ArInChar = BufferTicks
                     DCount = ArInChar.Length
-                    ' Same layout as MemorySinxroOut. "12345&1.25&3" is 12 chars, so the map needs
-                    ' 4 + 24 = 28 bytes.
-                    MapFile = MemoryMappedFile.CreateOrOpen(Instrument + ".dat", DCount * 2 + 4)
+                    ' Same layout as MemorySinxroOut. "12345&1.25&3" is 12 chars, so the record needs
+                    ' 4 + 24 = 28 bytes. A map keeps the size it was first made with, so it takes a
+                    ' whole page, room for any longer record. The previous handle is closed once the
+                    ' new one is open.
+                    OldMapFile = MapFile
+                    MapFile = MemoryMappedFile.CreateOrOpen(Instrument + ".dat", Environment.SystemPageSize)
+                    If OldMapFile IsNot Nothing Then OldMapFile.Dispose()
 
                     Using ViewAccessorK = MapFile.CreateViewAccessor(0, DCount * 2 + 4)
                         ViewAccessorK.Write(0, DCount)
