@@ -309,13 +309,15 @@ Module StreamTicks
                     ' TickCapacity. Scanning downward leaves IndexKopi at the lowest empty slot.
                     ' If slots 0–2 held data, it ends at 3, the last filled slot after the shift.
                     ' Once no slot is zero, it keeps its earlier value.
-                    For Tt = TickCapacity To 1 Step -1
-                        If DataTicks(0, Tt) = 0 Then IndexKopi = Tt
-                        DataTicks(0, Tt) = DataTicks(0, Tt - 1)
-                        DataTicks(1, Tt) = DataTicks(1, Tt - 1)
-                    Next
-                    DataTicks(0, 0) = DataTicksMemory(0)
-                    DataTicks(1, 0) = DataTicksMemory(1)
+                    SyncLock DataTicks
+                        For Tt = TickCapacity To 1 Step -1
+                            If DataTicks(0, Tt) = 0 Then IndexKopi = Tt
+                            DataTicks(0, Tt) = DataTicks(0, Tt - 1)
+                            DataTicks(1, Tt) = DataTicks(1, Tt - 1)
+                        Next
+                        DataTicks(0, 0) = DataTicksMemory(0)
+                        DataTicks(1, 0) = DataTicksMemory(1)
+                    End SyncLock
                     ' The record text is field1&field4&IndexKopi.
                     BufferTicks = BufferTicks & "&" & Trim(Str(IndexKopi))
 
@@ -356,12 +358,15 @@ Module StreamTicks
             If CopyDataTicks(0, 0) < DataTicks(0, 0) Then
                 FilesOutFlag = 1
                 Dim TIndexList As Integer
-                For TIndexList = 0 To TickCapacity
-                    CopyDataTicks(0, TIndexList) = DataTicks(0, TIndexList)
-                    CopyDataTicks(1, TIndexList) = DataTicks(1, TIndexList)
-                    ' Ends at the highest index with a nonzero field-1 value.
-                    If CopyDataTicks(0, TIndexList) > 0 Then OIndex = TIndexList
-                Next
+                ' LoadTicks waits to shift the history until the copy is whole.
+                SyncLock DataTicks
+                    For TIndexList = 0 To TickCapacity
+                        CopyDataTicks(0, TIndexList) = DataTicks(0, TIndexList)
+                        CopyDataTicks(1, TIndexList) = DataTicks(1, TIndexList)
+                        ' Ends at the highest index with a nonzero field-1 value.
+                        If CopyDataTicks(0, TIndexList) > 0 Then OIndex = TIndexList
+                    Next
+                End SyncLock
                 HistoryIndexMax = OIndex
                 Dim binaryFormatterTicks As New BinaryFormatter()
                 On Error Resume Next
