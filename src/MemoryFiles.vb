@@ -16,7 +16,9 @@ Module MemoryFiles
         Dim ArOutUnix() As Char
         ArOutUnix = SrtUnix
         Dim DCount As Integer = ArOutUnix.Length
+        Dim OldMapFile As MemoryMappedFile = MapFileSinxroUnix
         MapFileSinxroUnix = MemoryMappedFile.CreateOrOpen(Instrument + "SinxroOut.dat", DCount * 2 + 4)
+        If OldMapFile IsNot Nothing Then OldMapFile.Dispose()
 
         Using ViewAccessorK = MapFileSinxroUnix.CreateViewAccessor(0, DCount * 2 + 4)
             ViewAccessorK.Write(0, DCount)
@@ -39,6 +41,7 @@ Module MemoryFiles
             ReDim ArInChar(0 To DCount - 1)
             ZnakAcsessor.ReadArray(0, ArInChar, 0, DCount)
         End Using
+        ZnakFile.Dispose()
         Return UNIX - Val(New String(ArInChar))
     End Function
 
