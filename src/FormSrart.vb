@@ -35,8 +35,9 @@ Public Class FormSrart
     Private Sub FormSrart_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
         ' Position is saved first, while the form still reports its final location. A minimized or
         ' maximized window saves the location it has when restored.
-        botSetup(0) = If(Me.WindowState = FormWindowState.Normal, Me.Location, Me.RestoreBounds.Location).X
-        botSetup(1) = If(Me.WindowState = FormWindowState.Normal, Me.Location, Me.RestoreBounds.Location).Y
+        Dim SavedLocation As Point = If(Me.WindowState = FormWindowState.Normal, Me.Location, Me.RestoreBounds.Location)
+        botSetup(0) = SavedLocation.X
+        botSetup(1) = SavedLocation.Y
         Call BotSetupSave()
         ' Threads are aborted before CloseProgramm and the file deletions, and the pauses give
         ' them time to unwind.
