@@ -70,7 +70,6 @@ Module StreamTicks
                         Threading.Thread.Sleep(500)
                         Application.DoEvents()
                         On Error Resume Next
-                    Dim bbb As String = Application.StartupPath
                     ' If Shell throws, the error is skipped and ProcessId1 stays 0, so the start
                     ' is retried on the next pass.
                     ProcessId1 = Shell("Ticks_1.exe", AppWinStyle.MinimizedFocus, False)
@@ -140,7 +139,6 @@ Module StreamTicks
                         Threading.Thread.Sleep(500)
                         Application.DoEvents()
                         On Error Resume Next
-                    Dim bbb As String = Application.StartupPath
                     ProcessId2 = Shell("Ticks_2.exe", AppWinStyle.MinimizedFocus, False)
                     If ProcessId2 > 0 Then
                         SecondsWithoutTicks2 = 0
