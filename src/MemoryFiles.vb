@@ -1,5 +1,4 @@
 Imports System.IO.MemoryMappedFiles
-Imports System.Runtime.Serialization.Formatters.Binary
 
 Module MemoryFiles
     ''' <summary>
