@@ -33,12 +33,12 @@ Module MemoryFiles
         Dim DCount As Integer
         Dim ArInChar() As Char
         Dim ZnakFile As MemoryMappedFile = MemoryMappedFile.CreateOrOpen(Instrument + "SinxroOut.dat", DCount * 2 + 4)
-        Using ZnakAcsessor = ZnakFile.CreateViewAccessor(0, 4, MemoryMappedFileAccess.Read)
-            DCount = ZnakAcsessor.ReadInt32(0)
+        Using ZnakAccessor = ZnakFile.CreateViewAccessor(0, 4, MemoryMappedFileAccess.Read)
+            DCount = ZnakAccessor.ReadInt32(0)
         End Using
-        Using ZnakAcsessor = ZnakFile.CreateViewAccessor(4, DCount * 2, MemoryMappedFileAccess.Read)
+        Using ZnakAccessor = ZnakFile.CreateViewAccessor(4, DCount * 2, MemoryMappedFileAccess.Read)
             ReDim ArInChar(0 To DCount - 1)
-            ZnakAcsessor.ReadArray(0, ArInChar, 0, DCount)
+            ZnakAccessor.ReadArray(0, ArInChar, 0, DCount)
         End Using
         ZnakFile.Dispose()
         Return UNIX - Val(New String(ArInChar))

@@ -68,10 +68,10 @@ Module ModuleWork
     ''' ignored.
     ''' </summary>
     Public Sub BotSetupSave()
-        Dim binaryFormatterSinxro As New BinaryFormatter()
+        Dim binaryFormatterSetup As New BinaryFormatter()
         On Error Resume Next
-        Using fileStreamSinxro As Stream = System.IO.File.Create("setup.set")
-            binaryFormatterSinxro.Serialize(fileStreamSinxro, botSetup)
+        Using fileStreamSetup As Stream = System.IO.File.Create("setup.set")
+            binaryFormatterSetup.Serialize(fileStreamSetup, botSetup)
         End Using
     End Sub
     ''' <summary>
@@ -79,10 +79,10 @@ Module ModuleWork
     ''' botSetup keeps its previous value.
     ''' </summary>
     Public Sub BotSetupLoad()
-        Dim binaryFormatterSinxro As New BinaryFormatter() With {.Binder = New SetupBinder()}
+        Dim binaryFormatterSetup As New BinaryFormatter() With {.Binder = New SetupBinder()}
         On Error Resume Next
-        Using fileStreamSinxro As Stream = System.IO.File.Open("setup.set", FileMode.Open)
-            botSetup = binaryFormatterSinxro.Deserialize(fileStreamSinxro)
+        Using fileStreamSetup As Stream = System.IO.File.Open("setup.set", FileMode.Open)
+            botSetup = binaryFormatterSetup.Deserialize(fileStreamSetup)
         End Using
     End Sub
 End Module
